@@ -162,9 +162,9 @@ Public Class Form1
 
         Dim MyTouanPath As String
         If Directory.Exists(MyPath & "/touan_after") Then
-            MyTouanPath = MyPath & "\touan_after"
+            MyTouanPath = MyPath & "/touan_after"
         Else
-            MyTouanPath = MyPath & "\touan"
+            MyTouanPath = MyPath & "/touan"
         End If
         PictureBox1.Visible = False
         Label6.Visible = True
@@ -497,9 +497,9 @@ Public Class Form1
             Do While File.Exists(desktopPath & "/" & nametest & Bmode & "(" & k & ").csv")
                 k = k + 1
             Loop
-            System.IO.File.Copy(MyPath & "/seiseki.csv", desktopPath & "/" & nametest & Bmode & "(" & k & ").csv")
+            System.IO.File.Copy(MyPath & "/seiseki" & Bmode & ".csv", desktopPath & "/" & nametest & Bmode & "(" & k & ").csv")
         Else
-            System.IO.File.Copy(MyPath & "/seiseki.csv", desktopPath & "/" & nametest & Bmode & ".csv")
+            System.IO.File.Copy(MyPath & "/seiseki" & Bmode & ".csv", desktopPath & "/" & nametest & Bmode & ".csv")
         End If
         ' The comparison file is copied only in B mode, with the same k suffix as the results
         ' table.
@@ -672,7 +672,7 @@ Public Class Form1
 
         Dim Saitenfolder As Boolean = Directory.Exists(MyPath & "/saiten")
         If Saitenfolder = True Then
-            System.Diagnostics.Process.Start(MyPath & "\saiten")
+            System.Diagnostics.Process.Start(MyPath & "/saiten")
         Else
             MsgBox("まだ採点答案が作成されていないようです。" & vbCrLf & "「3. 採点(得点の割り振り)をする」で全ての問題の採点を終わらせてから、「4. 集計・採点答案を作る」をクリックしてください。")
         End If

@@ -23,6 +23,76 @@ Partial Public Class Form2
     End Sub
 
     ''' <summary>
+    ''' From Form1, copies the chosen sheets in name order to touan/001.png and up and starts
+    ''' zahyou.txt afresh. From Form4, shows the area of question RightClickNumber to be redrawn.
+    ''' </summary>
+    Private Sub Form2_Load(ByVal sender As Object, ByVal e As EventArgs)
+        If CallfromForm4 = True Then
+            LastFileNo = Form3.GetNinzu()
+            GroupBox1.Visible = False
+            Button1.Visible = True
+            MukiKetteiZumi = 1
+            Button3_Click(sender, e)
+            Exit Sub
+        End If
+
+        Dim ofd As New OpenFileDialog
+        ofd.Title = "答案の画像ファイルを選んでください"
+        ofd.Filter = "画像ファイル|*.png;*.jpg;*.jpeg;*.bmp;*.gif;*.tif;*.tiff|すべてのファイル|*.*"
+        ofd.Multiselect = True
+        If ofd.ShowDialog() <> DialogResult.OK Then
+            Close()
+            Exit Sub
+        End If
+        Dim files() As String = ofd.FileNames
+        Array.Sort(files)
+        Directory.CreateDirectory(MyPath & "/touan")
+        Directory.CreateDirectory(MyPath & "/ini")
+        For i As Integer = 0 To files.Length - 1
+            File.Copy(files(i), MyPath & "/touan/" & String.Format("{0:D3}", i + 1) & ".png", True)
+        Next
+        File.Delete(MyPath & "/ini/zahyou.txt")
+        LastFileNo = files.Length
+        PictureBox1.Image = Form1.CreateImage(MyPath & "/touan/" & String.Format("{0:D3}", LastFileNo) & ".png")
+        GroupBox1.Visible = True
+        Button1.Visible = False
+        Button3.Visible = False
+        MukiKetteiZumi = 0
+        rotatecount = 0
+    End Sub
+
+    ''' <summary>
+    ''' Takes back the last area: from Form1 the last line of zahyou.txt, from Form4 the new area,
+    ''' then shows the sheet with the areas that remain shaded.
+    ''' </summary>
+    Private Sub Button3_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim zahyou() As String = {}
+        If File.Exists(MyPath & "/ini/zahyou.txt") Then
+            zahyou = File.ReadAllLines(MyPath & "/ini/zahyou.txt", Encoding.GetEncoding("shift_jis"))
+        End If
+        Dim first As Integer = 0
+        If CallfromForm4 = True Then
+            first = Form4.RightClickNumber
+            ChangeAxis = zahyou(first)
+            ReDim Preserve zahyou(first)
+        ElseIf zahyou.Length > 0 Then
+            ReDim Preserve zahyou(zahyou.Length - 2)
+            File.WriteAllLines(MyPath & "/ini/zahyou.txt", zahyou, Encoding.GetEncoding("shift_jis"))
+        End If
+        img = New Bitmap(MyPath & "/touan/" & String.Format("{0:D3}", LastFileNo) & ".png")
+        Dim g3 As Graphics = Graphics.FromImage(img)
+        Dim br As New SolidBrush(Color.FromArgb(32, Color.Red))
+        For q As Integer = first To zahyou.Length - 1
+            Dim a() As Integer = GetPicPosition(q)
+            g3.FillRectangle(br, a(0), a(1), a(2), a(3))
+        Next
+        g3.Dispose()
+        br.Dispose()
+        DisposePictureBoxImage()
+        PictureBox1.Image = img
+    End Sub
+
+    ''' <summary>
     ''' Returns the four integers x, y, w and h from the zero-based line q of zahyou.txt.
     ''' </summary>
     Private Function GetPicPosition(ByVal q As Integer)
@@ -289,7 +359,7 @@ Partial Public Class Form2
 
                 Dim Imagefilename As String = String.Format("{0:D3}", i) & ".png"
                 System.Diagnostics.Debug.Print(MyPath & "\touan\" & Imagefilename)
-                Dim srcBmp As New Bitmap(MyPath & "\touan\" & Imagefilename)
+                Dim srcBmp As New Bitmap(MyPath & "/touan/" & Imagefilename)
                 ' The pixels are copied so the file lock on the source is released before the same
                 ' path is overwritten below.
                 Dim bmp As New Bitmap(srcBmp)
@@ -304,7 +374,7 @@ Partial Public Class Form2
                         bmp.RotateFlip(RotateFlipType.Rotate270FlipNone)
                 End Select
                 PictureBox1.Image = bmp
-                PictureBox1.Image.Save(MyPath & "\touan\" & Imagefilename, ImageFormat.Jpeg)
+                PictureBox1.Image.Save(MyPath & "/touan/" & Imagefilename, ImageFormat.Jpeg)
             Next
         End If
         img = New Bitmap(MyPath & "/touan/" & String.Format("{0:D3}", LastFileNo) & ".png")
@@ -347,13 +417,13 @@ Partial Public Class Form2
     End Sub
     Private Sub SaveTempPicfromPictureBox()
         '初期化前のPictureBox画像を一時プッシュ
-        PictureBox1.Image.Save(MyPath & "\ini\temppic.png", Imaging.ImageFormat.Png)
+        PictureBox1.Image.Save(MyPath & "/ini/temppic.png", Imaging.ImageFormat.Png)
     End Sub
     Private Sub RotateandShowImage()
         'Imageからのコンバートをはずしてから、ビットマップの有無を確認してから、イメージアクセスを行う
 
         DisposePictureBoxImage()
-        Dim srcBmp As New Bitmap(MyPath & "\ini\temppic.png")
+        Dim srcBmp As New Bitmap(MyPath & "/ini/temppic.png")
         ' Copying releases temppic.png so that the next press can overwrite it.
         Dim bmp As New Bitmap(srcBmp)
         srcBmp.Dispose()

@@ -85,7 +85,7 @@ Public Class Form3
 
             ' Sheet images are expected as 001.png, 002.png and so on, matching index i + 1. D3
             ' sets a minimum width only, so sheet 1000 is named 1000.png.
-            Dim bmp As New Bitmap(MyPath & "\touan\" & String.Format("{0:D3}", i + 1) & ".png")
+            Dim bmp As New Bitmap(MyPath & "/touan/" & String.Format("{0:D3}", i + 1) & ".png")
             ' Copies only the name area (rect1) of the sheet into the top-left of a bitmap sized
             ' to that area.
             g_name.DrawImage(bmp, rect2, rect1, GraphicsUnit.Pixel)
@@ -389,7 +389,7 @@ Public Class Form3
     ''' Order matters here. The count sizes the arrays, the name area sizes the controls, and names
     ''' must be loaded before drawing.
     ''' </summary>
-    Private Sub Form3_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub Form3_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The label shows the page number one-based, while NowPage stays zero-based.
         LabelNowPage.Text = 1
         NowPage = 0

@@ -349,7 +349,7 @@ Public Class Form4
             Dim Gr As Graphics = Graphics.FromImage(tmp)
             ' Must run before the Bitmap below is created, because that reads the temp copy.
             PreparePic(i)
-            Dim k As Bitmap = New Bitmap(Form1.tempdirectry + "\" + String.Format("{0:D3}", i + 1) + ".tmp")
+            Dim k As Bitmap = New Bitmap(Form1.tempdirectry + "/" + String.Format("{0:D3}", i + 1) + ".tmp")
             ' DrawImage takes the destination rectangle first. The crop at (x, y, w, h) of the
             ' full page is drawn into (0, 0, w, h) of the new bitmap, whatever the variable names
             ' suggest.
@@ -856,10 +856,10 @@ Public Class Form4
     End Sub
 
     ''' <summary>
-    ''' Handles Shown, not Load. Bmode, Ninzu and Mondaisuu come first because every array size and
-    ''' file name below depends on them.
+    ''' Handles Load, which comes at every opening of this instance, unlike Shown under Mono. Bmode,
+    ''' Ninzu and Mondaisuu come first because every array size and file name below depends on them.
     ''' </summary>
-    Private Sub Form4_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
+    Private Sub Form4_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Dim tn As DateTime = DateTime.Now
         message = "[" + tn.ToString("yyyy/MM/dd HH:mm:ss") + "]採点開始" + vbCrLf
         Bmode = Form1.GetBmode()
@@ -1012,7 +1012,7 @@ Public Class Form4
             Dim w As Integer = Int32.Parse(PicPosition(NowTrade, 2))
             Dim h As Integer = Int32.Parse(PicPosition(NowTrade, 3))
 
-            Dim TogifileName As String = Form1.tempdirectry & "\temp.png"
+            Dim TogifileName As String = Form1.tempdirectry & "/temp.png"
 
             ' Paint mode: the crop is saved to temp.png, edited in Paint, then pasted back over
             ' the page image at the same rectangle.
@@ -1048,7 +1048,7 @@ Public Class Form4
         Dim sourceArea As Rectangle = New Rectangle(0, 0, targetArea.Width, targetArea.Height)
 
         Dim j As Integer = n + 1
-        Dim k As Bitmap = New Bitmap(Form1.tempdirectry + "\" + String.Format("{0:D3}", (j)) + ".tmp")
+        Dim k As Bitmap = New Bitmap(Form1.tempdirectry + "/" + String.Format("{0:D3}", (j)) + ".tmp")
 
         Gr.DrawImage(k, sourceArea, targetArea, GraphicsUnit.Pixel)
         KiritoriPictureBox(n).Image = tmp
@@ -1066,7 +1066,7 @@ Public Class Form4
         Dim sourceArea As Rectangle = New Rectangle(0, 0, targetArea.Width, targetArea.Height)
 
         Dim j As Integer = n + 1
-        Dim k As Bitmap = New Bitmap(Form1.tempdirectry + "\" + String.Format("{0:D3}", (j)) + ".tmp")
+        Dim k As Bitmap = New Bitmap(Form1.tempdirectry + "/" + String.Format("{0:D3}", (j)) + ".tmp")
 
         Gr.DrawImage(k, sourceArea, targetArea, GraphicsUnit.Pixel)
         tmp.Save(filename, System.Drawing.Imaging.ImageFormat.Png)
@@ -1080,7 +1080,7 @@ Public Class Form4
         Dim KiritoriIndex As Integer = n + 1
 
         Dim togimg As Image = New Bitmap(filename)
-        Dim ueimg As Image = CreateImage(Form1.tempdirectry + "\" + String.Format("{0:D3}", (KiritoriIndex)) + Bmode + ".tmp")
+        Dim ueimg As Image = CreateImage(Form1.tempdirectry + "\" + String.Format("{0:D3}", (KiritoriIndex)) + ".tmp")
         Dim backimage As Bitmap = New Bitmap(ueimg)
         Dim g As Graphics = Graphics.FromImage(backimage)
         g.DrawImage(ueimg, New Rectangle(New Point(0, 0), ueimg.Size))
@@ -1091,7 +1091,7 @@ Public Class Form4
         ' Saved to both the touan page image and the temp copy, so the edit persists and
         ' PreparePic will not replace the temp copy.
         backimage.Save(MyPath + "/touan/" + String.Format("{0:D3}", (KiritoriIndex)) + ".png", System.Drawing.Imaging.ImageFormat.Png)
-        backimage.Save(Form1.tempdirectry + "\" + String.Format("{0:D3}", (KiritoriIndex)) + ".tmp", System.Drawing.Imaging.ImageFormat.Png)
+        backimage.Save(Form1.tempdirectry + "/" + String.Format("{0:D3}", (KiritoriIndex)) + ".tmp", System.Drawing.Imaging.ImageFormat.Png)
         g.Dispose()
         backimage.Dispose()
 

@@ -66,8 +66,8 @@ Public Class Form6
             If ntestname = "" Then
                 Exit Sub
             End If
-            ' The check uses the typed name, but the folder created below is named by number.
-            If System.IO.Directory.Exists(GGPath & "/" & ntestname) Then
+            ' Folders are named by number, so an existing name is looked up in the list.
+            If ComboBox1.Items.Contains(ntestname) Then
                 MsgBox("すでにあるテストとは異なる名前を登録してください。")
             Else
                 System.IO.Directory.CreateDirectory(GGPath & "/" & maxnumber)
@@ -79,9 +79,10 @@ Public Class Form6
             End If
 
         End While
-        ' ShowDialog is modal, so this form hides only after Form1 closes.
+        ' ShowDialog is modal, so this form closes, ending the program, only after Form1 closes. Mono
+        ' refuses Form1_Closing's own Close of this form while Form1 is still modal.
         Form1.ShowDialog()
-        Me.Hide()
+        Me.Close()
     End Sub
     Private Sub RenewList()
         Dim prenum As Integer = UBound(table)
@@ -219,7 +220,7 @@ Public Class Form6
         Else
             GGsend = wrtnum
             Form1.ShowDialog()
-            Me.Hide()
+            Me.Close()
         End If
 
     End Sub
