@@ -327,7 +327,7 @@ Partial Public Class Form2
             Form1.HyoujiSettei()
 
             CallfromForm4 = False
-            PictureBox1.Image.Dispose()
+            DisposePictureBoxImage()
             Me.Close()
 
         End If

@@ -138,7 +138,7 @@ Module Ui
                    Dim f As Form = Dialog("File name:")
                    If f Is Nothing Then Return False
                    If files.Length = 0 Then Return Answer("File name:", "Cancel")()
-                   All(f).OfType(Of ComboBox).First().Text = String.Join(" ", files.Select(Function(x) """" & x & """"))
+                   All(f).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = String.Join(" ", files.Select(Function(x) """" & x & """"))
                    Return Answer("File name:", "Open")()
                End Function
     End Function
@@ -149,6 +149,32 @@ Module Ui
                    a()
                    Return True
                End Function
+    End Function
+
+    ''' <summary>Test 1's folder with count sheets in touan/, the default g.ini and, when given, zahyou.txt and meibo.txt.</summary>
+    Public Sub Prepare(count As Integer, Optional zahyou() As String = Nothing, Optional meibo() As String = Nothing)
+        Fresh("1,数学")
+        ' Forms 2 to 5 take their folder from Form1.nt when first reached, which the steps do early.
+        G.Forms.Form1.nt = "1"
+        Sheets(Test & "/touan", count)
+        Directory.CreateDirectory(Test & "/ini")
+        File.WriteAllLines(Test & "/g.ini", {"MS ゴシック", "20", "", "点", "-60", "20", "MS ゴシック", "14", "15", "-5", "MS ゴシック", "45", "-100", "15"}, Text.Encoding.GetEncoding("shift_jis"))
+        If zahyou IsNot Nothing Then File.WriteAllLines(Test & "/ini/zahyou.txt", zahyou)
+        If meibo IsNot Nothing Then File.WriteAllLines(Test & "/ini/meibo.txt", meibo, Text.Encoding.GetEncoding("shift_jis"))
+    End Sub
+
+    Public Function Lines(name As String) As String()
+        Return File.ReadAllLines(Test & "/" & name, Text.Encoding.GetEncoding("shift_jis"))
+    End Function
+
+    ''' <summary>Drags the mouse over c from (x1, y1) to (x2, y2).</summary>
+    Public Function Drag(c As Control, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer) As Func(Of Boolean)
+        Return Check(Sub()
+                         Mouse(c, "OnMouseDown", x1, y1)
+                         Mouse(c, "OnMouseMove", x2, y2)
+                         Mouse(c, "OnMouseMove", x2, y2)
+                         Mouse(c, "OnMouseUp", x2, y2)
+                     End Sub)
     End Function
 
     ''' <summary>Draws count sheets, 400x300, each with its number, and returns their paths.</summary>
