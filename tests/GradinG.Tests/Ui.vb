@@ -16,6 +16,8 @@ Module Ui
         Dim i As Integer = 0, ticks As Integer = 0
         Dim failure As Exception = Nothing
         Dim t As New Timer With {.Interval = 50}
+        Dim thrown As Threading.ThreadExceptionEventHandler = Sub(o, e) failure = If(failure, e.Exception)
+        AddHandler Application.ThreadException, thrown
         AddHandler t.Tick, Sub()
                                ticks += 1
                                If i < steps.Length AndAlso failure Is Nothing Then
@@ -25,9 +27,10 @@ Module Ui
                                        failure = ex
                                    End Try
                                End If
-                               If failure IsNot Nothing OrElse ticks > 400 Then
+                               If ticks > 200 Then failure = If(failure, New TimeoutException(String.Join(" | ", Application.OpenForms.Cast(Of Form).Select(Function(f) String.Join(";", Texts(f))))))
+                               If failure IsNot Nothing Then
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
-                                       f.Close()
+                                       f.BeginInvoke(New Action(AddressOf f.Close))
                                    Next
                                End If
                            End Sub
@@ -37,6 +40,7 @@ Module Ui
         Finally
             t.Stop()
             t.Dispose()
+            RemoveHandler Application.ThreadException, thrown
         End Try
         If failure IsNot Nothing Then Throw New Exception("step " & i, failure)
         Assert.True(i = steps.Length, "stuck at step " & i)
@@ -83,7 +87,10 @@ Module Ui
     End Function
 
     Public Function Click(b As Control) As Func(Of Boolean)
-        Return Click(Sub() Raise(b, "OnClick", EventArgs.Empty))
+        Return Click(Sub()
+                         b.FindForm().Activate()
+                         Raise(b, "OnClick", EventArgs.Empty)
+                     End Sub)
     End Function
 
     ''' <summary>Calls a control's protected On... method, as a user's mouse or key would.</summary>
@@ -119,6 +126,18 @@ Module Ui
                    Dim b As Control = All(f).First(Function(c) TypeOf c Is Button AndAlso c.Text = button)
                    f.BeginInvoke(Sub() CType(b, Button).PerformClick())
                    Return True
+               End Function
+    End Function
+
+    ''' <summary>
+    ''' Like Answer for a message shown while f closes. Under Mono, once a Form2 has closed in this
+    ''' process, a later one's closing message returns at once and the form stays open: it is ended here.
+    ''' </summary>
+    Public Function Answered(message As String, f As Form) As Func(Of Boolean)
+        Return Function()
+                   If Not f.Visible OrElse Answer(message, "OK")() Then Return True
+                   f.DialogResult = DialogResult.Cancel
+                   Return False
                End Function
     End Function
 
@@ -176,6 +195,29 @@ Module Ui
                          Mouse(c, "OnMouseUp", x2, y2)
                      End Sub)
     End Function
+
+    ''' <summary>Runs the Shared function name of t in a fresh program: an AppDomain whose folder is a copy of this one.</summary>
+    Public Function Isolated(folder As String, t As Type, name As String) As String
+        Directory.CreateDirectory(folder)
+        For Each f As String In Directory.GetFiles(Dir)
+            File.Copy(f, Path.Combine(folder, Path.GetFileName(f)), True)
+        Next
+        Dim setup As New AppDomainSetup With {.ApplicationBase = folder, .ConfigurationFile = folder & "/GradinG.Tests.dll.config"}
+        Dim domain As AppDomain = AppDomain.CreateDomain(name, Nothing, setup)
+        Try
+            Return CType(domain.CreateInstanceAndUnwrap(GetType(Runner).Assembly.FullName, GetType(Runner).FullName), Runner).Run(t.FullName, name)
+        Finally
+            AppDomain.Unload(domain)
+        End Try
+    End Function
+
+    Public Class Runner
+        Inherits MarshalByRefObject
+
+        Public Function Run(type As String, name As String) As String
+            Return CStr(GetType(Runner).Assembly.GetType(type).GetMethod(name).Invoke(Nothing, Nothing))
+        End Function
+    End Class
 
     ''' <summary>Draws count sheets, 400x300, each with its number, and returns their paths.</summary>
     Public Function Sheets(folder As String, count As Integer) As String()
