@@ -68,6 +68,7 @@ Public Class Form3
         For i As Integer = 0 To 3
             NamePosition(i) = Integer.Parse(TxT(i))
         Next
+        sr.Close()
     End Sub
     Private Sub MeiretutoMeiboTextBox()
         Dim X As Integer = NamePosition(0)

@@ -504,6 +504,7 @@ Public Class Form4
             nCnt += 1
 
         End While
+        sr.Close()
 
         Return nCnt
 

@@ -56,13 +56,13 @@ Public Class LoadTests
                  Check(Sub() Mouse(f4.FlowLayoutPanel1.Controls("MondaiButton1"), "OnMouseDown", 5, 5, MouseButtons.Right)),
                  Click(Sub() f4.サイズ変更ToolStripMenuItem.PerformClick()), Shown(f2),
                  Check(Sub() Assert.True(f2.Button1.Visible AndAlso Not f2.GroupBox1.Visible)),
-                 Drag(f2.PictureBox1, 300, 300, 400, 400), Click(f2.Button1),
+                 Drag(f2.PictureBox1, 300, 300, 400, 400),
+                 Click(f2.Button1), Answer("切り取り作業を終了して元の画面に戻ります。", "OK"),
                  Check(Sub()
                            Dim now = Lines("ini/zahyou.txt")
-                           Console.WriteLine("NOW " & String.Join("|", now))
                            Assert.Equal({zahyou(0), zahyou(2)}, {now(0), now(2)})
                            Assert.NotEqual(zahyou(1), now(1))
                        End Sub),
-                 Answered("切り取り作業を終了して元の画面に戻ります。", f2), Click(Sub() f4.Close()))
+                 Click(Sub() f4.Close()))
     End Sub
 End Class

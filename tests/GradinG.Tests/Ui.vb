@@ -15,6 +15,7 @@ Module Ui
     Public Sub Run(action As Action, ParamArray steps() As Func(Of Boolean))
         Dim i As Integer = 0, ticks As Integer = 0
         Dim failure As Exception = Nothing
+        Posted = Nothing
         Dim t As New Timer With {.Interval = 50}
         Dim thrown As Threading.ThreadExceptionEventHandler = Sub(o, e) failure = If(failure, e.Exception)
         AddHandler Application.ThreadException, thrown
@@ -27,6 +28,7 @@ Module Ui
                                        failure = ex
                                    End Try
                                End If
+                               failure = If(failure, Posted)
                                If ticks > 200 Then failure = If(failure, New TimeoutException(String.Join(" | ", Application.OpenForms.Cast(Of Form).Select(Function(f) String.Join(";", Texts(f))))))
                                If failure IsNot Nothing Then
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
@@ -78,10 +80,23 @@ Module Ui
         Return Function() f.Visible
     End Function
 
+    ''' <summary>What a posted action threw; Run fails with it.</summary>
+    Private Posted As Exception
+
     ''' <summary>Posts the action, so a modal form that it opens doesn't block the steps.</summary>
+    Public Sub Post(a As Action)
+        Application.OpenForms(0).BeginInvoke(New Action(Sub()
+                                                            Try
+                                                                a()
+                                                            Catch ex As Exception
+                                                                Posted = If(Posted, ex)
+                                                            End Try
+                                                        End Sub))
+    End Sub
+
     Public Function Click(a As Action) As Func(Of Boolean)
         Return Function()
-                   Application.OpenForms(0).BeginInvoke(a)
+                   Post(a)
                    Return True
                End Function
     End Function
@@ -124,20 +139,8 @@ Module Ui
                    Dim f As Form = Dialog(message)
                    If f Is Nothing Then Return False
                    Dim b As Control = All(f).First(Function(c) TypeOf c Is Button AndAlso c.Text = button)
-                   f.BeginInvoke(Sub() CType(b, Button).PerformClick())
+                   Post(Sub() CType(b, Button).PerformClick())
                    Return True
-               End Function
-    End Function
-
-    ''' <summary>
-    ''' Like Answer for a message shown while f closes. Under Mono, once a Form2 has closed in this
-    ''' process, a later one's closing message returns at once and the form stays open: it is ended here.
-    ''' </summary>
-    Public Function Answered(message As String, f As Form) As Func(Of Boolean)
-        Return Function()
-                   If Not f.Visible OrElse Answer(message, "OK")() Then Return True
-                   f.DialogResult = DialogResult.Cancel
-                   Return False
                End Function
     End Function
 
