@@ -333,6 +333,8 @@ Partial Public Class Form2
         End If
     End Sub
     Private Sub Form2_Closing() Handles MyBase.Closing
+        ' The same instance opens next from Form1's Button1, which doesn't set the flag.
+        CallfromForm4 = False
         If File.Exists(MyPath & "\ini\zahyou.txt") Then
             MsgBox("切り取り作業を終了して元の画面に戻ります。")
 

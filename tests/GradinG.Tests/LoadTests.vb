@@ -63,6 +63,9 @@ Public Class LoadTests
                            Assert.Equal({zahyou(0), zahyou(2)}, {now(0), now(2)})
                            Assert.NotEqual(zahyou(1), now(1))
                        End Sub),
-                 Click(Sub() f4.Close()))
+                 Click(Sub() f4.Close()),
+                 Click(G.Forms.Form1.Button1), Answer("同じフォルダ内の以前に作業していたデータは削除されます。", "OK"), Pick(),
+                 Answer("切り取り作業を終了して元の画面に戻ります。", "OK"),
+                 Check(Sub() Assert.False(Directory.Exists(Test & "/touan"))))
     End Sub
 End Class
