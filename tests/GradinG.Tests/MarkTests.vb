@@ -63,6 +63,7 @@ Public Class MarkTests
                  Check(Sub() f4.TextBox4.Text = ""), Click(f4.Button17),
                  Check(Sub() Assert.Equal({1}, Shown4())),
                  Click(Sub() f4.Close()))
+        Assert.False(File.Exists(Test & "/ini/001_used.txt"))
     End Sub
 
     <Fact>
