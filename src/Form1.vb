@@ -151,11 +151,15 @@ Public Class Form1
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
 
         Debug.Print("Show Form4")
-        Form4.ShowDialog(Me)
+        ' B mode hides paint mode and comments; the next opening without it shows them again.
         If CheckBox1.Checked = True Then
             Form4.Button11.Visible = False
             Form4.Button12.Visible = False
+        Else
+            Form4.Button11.Visible = True
+            Form4.Button12.Visible = True
         End If
+        Form4.ShowDialog(Me)
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
@@ -281,6 +285,7 @@ Public Class Form1
                 sReader.Close()
             Next
         Catch
+            sReader.Close()
             MsgBox("全ての問題の採点が済んでいますか？とりあえず、採点が済んでいない問題は無視して答案を作成します。")
         End Try
 
@@ -393,6 +398,7 @@ Public Class Form1
         ' The writer is closed here because the comparison below reopens this same file when B
         ' mode is on.
         ssw.Close()
+        sReader2.Close()
 
         Label6.Visible = False
 
@@ -501,9 +507,9 @@ Public Class Form1
         Else
             System.IO.File.Copy(MyPath & "/seiseki" & Bmode & ".csv", desktopPath & "/" & nametest & Bmode & ".csv")
         End If
-        ' The comparison file is copied only in B mode, with the same k suffix as the results
-        ' table.
-        If Bmode = "_B" Then
+        ' The comparison file is copied only in B mode where seiseki.csv exists, as Button5 writes
+        ' it only then, with the same k suffix as the results table.
+        If Bmode = "_B" And File.Exists(MyPath & "/seiseki.csv") Then
             If k = 0 Then
                 File.Copy(MyPath & "/Huicchi.csv", desktopPath & "/" & nametest & Bmode & "_比較.csv")
             Else
@@ -598,6 +604,7 @@ Public Class Form1
 
         ' Drawing goes onto a copy, so the preview never changes 001.png. The loaded scan is
         ' disposed at the end.
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = New Bitmap(targetimage)
         Dim g As Graphics
 
@@ -806,6 +813,7 @@ Public Class Form1
 
         Dim w As Integer = tempimage.Width
         Dim h As Integer = tempimage.Height
+        tempimage.Dispose()
         Erase hairetu
 
         ' The canvas takes 001.png's size and is reused for every scan. Each scan is drawn over it
@@ -837,6 +845,8 @@ Public Class Form1
             Next
         End If
 
+        g.Dispose()
+        bmp.Dispose()
         w = Nothing
         h = Nothing
         startpoint = Nothing
@@ -852,11 +862,10 @@ Public Class Form1
     End Sub
 
     Public Shared Function CreateImage(ByVal filename As String) As Image
-        ' The file is read through a stream that is closed before returning, so the file is free
+        ' The file is read whole into a memory stream, which the image keeps, so the file is free
         ' to be saved over at the same path, as Button9 does.
-        Dim fs As New FileStream(filename, FileMode.Open, FileAccess.Read)
+        Dim fs As New MemoryStream(File.ReadAllBytes(filename))
         Dim img As Image = Image.FromStream(fs)
-        fs.Close()
         Return img
     End Function
 

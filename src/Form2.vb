@@ -148,7 +148,7 @@ Partial Public Class Form2
     End Sub
     Private Sub PictureBox1_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles PictureBox1.MouseUp
         Dim s As Integer, t As Integer, u As Integer, v As Integer
-        If MukiKetteiZumi = 1 Then
+        If MukiKetteiZumi = 1 And e.Button = MouseButtons.Left Then
             If e.Button = MouseButtons.Left Then
                 Dim g As System.Drawing.Graphics
                 Dim p As System.Drawing.Pen
@@ -172,8 +172,10 @@ Partial Public Class Form2
                 Dim boxHeight As Integer = PictureBox1.Size.Height   '例）2000
                 Dim boxRatio As Double = boxWidth / boxHeight          '比は1
                 Dim ImagePath As String = MyPath & "/touan/" & String.Format("{0:D3}", LastFileNo) & ".png"
-                Dim imgWidth As Integer = Image.FromFile(ImagePath).Width   '例）4567
-                Dim imgHeight As Integer = Image.FromFile(ImagePath).Height  '例）3124
+                Dim sheet As Image = Image.FromFile(ImagePath)
+                Dim imgWidth As Integer = sheet.Width   '例）4567
+                Dim imgHeight As Integer = sheet.Height  '例）3124
+                sheet.Dispose()
                 ImagePath = Nothing
                 Dim imgRatio As Double = imgWidth / imgHeight    '比は1.46
                 '縦で行く場合、画像縦/箱縦では、
@@ -230,6 +232,7 @@ Partial Public Class Form2
                 ' directly in image pixels.
                 Dim bitmap As New Bitmap(PictureBox1.Image)
                 With PictureBox2
+                    If .Image IsNot Nothing Then .Image.Dispose()
                     .Image = New Bitmap(u, v)
                     .SizeMode = PictureBoxSizeMode.Zoom
                     g2 = Graphics.FromImage(.Image)

@@ -91,6 +91,7 @@ Public Class Form3
             ' to that area.
             g_name.DrawImage(bmp, rect2, rect1, GraphicsUnit.Pixel)
             g_name.Dispose()
+            bmp.Dispose()
             MeiboPictureBox(j).Image = bmp_name
             MeiboTextBox(j).Text = Meiretu(i)
             FlowLayoutPanel1.Controls.Add(MeiboGroupBox(j))
@@ -417,12 +418,12 @@ Public Class Form3
         'ファイルを開く
         Dim bs As Byte() = System.IO.File.ReadAllBytes(fn)
         Dim cd As Encoding = GetCode(bs)
-        Debug.Print(cd.ToString)
+        Debug.Print(cd?.ToString)
         bs = Nothing
 
         ' Only UTF-8 is read as UTF-8, which is the StreamReader default. Every other detected
-        ' encoding is read as Shift_JIS.
-        If cd.ToString = "System.Text.UTF8Encoding" Then
+        ' encoding, or none, is read as Shift_JIS.
+        If cd?.ToString = "System.Text.UTF8Encoding" Then
             Dim sr As New System.IO.StreamReader(fn)
             Dim i As Integer
             ' Reads one name per sheet in order. If the file has fewer lines than sheets, the
@@ -496,13 +497,14 @@ Public Class Form3
 
     ''' <summary>
     ''' Pages are zero-based with 90 sheets each, so page 2 of 200 sheets covers indexes 180 to 199.
-    ''' If the page starts past the last sheet, the previous page's range is used instead.
+    ''' If the page starts past the last sheet, the previous page's range is used instead, but
+    ''' never below 0, so without sheets page 0 shows nothing.
     ''' </summary>
     Private Function ViewStartIndex(NowPage As Integer) As Integer
         If (Ninzu >= NowPage * OnePageIndex + 1) Then
             Return NowPage * OnePageIndex + 1 - 1
         Else
-            Return (NowPage - 1) * OnePageIndex + 1 - 1
+            Return Math.Max((NowPage - 1) * OnePageIndex + 1 - 1, 0)
         End If
     End Function
     ''' <summary>

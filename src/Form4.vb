@@ -354,6 +354,7 @@ Public Class Form4
             ' full page is drawn into (0, 0, w, h) of the new bitmap, whatever the variable names
             ' suggest.
             Gr.DrawImage(k, sourceArea, targetArea, GraphicsUnit.Pixel)
+            If KiritoriPictureBox(i).Image IsNot Nothing Then KiritoriPictureBox(i).Image.Dispose()
             KiritoriPictureBox(i).Image = tmp
             Gr.Dispose()
             k.Dispose()
@@ -675,11 +676,12 @@ Public Class Form4
     ''' <summary>
     ''' Example with 90 per page and Ninzu 200: page 0 gives 0–89, page 1 gives 90–179, page 2 gives
     ''' 180–199. If NowPage lies past the last student (Ninzu 180, page 2), both functions fall back
-    ''' to the previous page, 90–179.
+    ''' to the previous page, 90–179. The start is never below 0, so without students page 0 shows
+    ''' nothing.
     ''' </summary>
     Private Function ViewStartIndex(ByVal NowPage As Integer) As Integer
         If Ninzu < NowPage * OnePageIndex + 1 Then
-            Return (NowPage - 1) * OnePageIndex + 1 - 1
+            Return Math.Max((NowPage - 1) * OnePageIndex + 1 - 1, 0)
         Else
             Return NowPage * OnePageIndex + 1 - 1
         End If
@@ -707,10 +709,8 @@ Public Class Form4
 
     Private Sub DisposeAll()
         For i As Integer = 0 To Ninzu - 1
-            Dim closing As Control() = Me.Controls.Find("MyGroupBox" & CStr(i), True)
-            If closing.Length > 0 Then
-                closing(0).Dispose()
-            End If
+            If KiritoriPictureBox(i).Image IsNot Nothing Then KiritoriPictureBox(i).Image.Dispose()
+            KiritoriGroupBox(i).Dispose()
         Next
 
         For i As Integer = 0 To Mondaisuu - 1
@@ -1099,9 +1099,9 @@ Public Class Form4
     End Sub
 
     Public Shared Function CreateImage(ByVal filename As String) As Image
-        Dim fs As IO.FileStream = New System.IO.FileStream(filename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+        ' The image keeps the stream it was decoded from, so it is a copy of the file in memory.
+        Dim fs As IO.MemoryStream = New System.IO.MemoryStream(File.ReadAllBytes(filename))
         Dim pics As Image = Drawing.Image.FromStream(fs)
-        fs.Close()
         Return pics
     End Function
 
@@ -1117,12 +1117,13 @@ Public Class Form4
     Private Sub TensuuBox_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
         Dim i As Integer = Integer.Parse((CType(sender, TextBox)).Name.Substring(11))
         Dim p As Integer
-        ' An empty box clears the score (p = -1 becomes Nothing). Any other text must parse as an
-        ' integer.
+        ' An empty box clears the score (p = -1 becomes Nothing). Text that isn't a whole number
+        ' puts the stored score back in the box.
         If (CType(sender, TextBox)).Text = "" Then
             p = -1
-        Else
-            p = Integer.Parse((CType(sender, TextBox)).Text)
+        ElseIf Not Integer.TryParse((CType(sender, TextBox)).Text, p) Then
+            CType(sender, TextBox).Text = intPoint(i)
+            Exit Sub
         End If
         PointtointPoint(i, p)
     End Sub
@@ -1233,12 +1234,13 @@ Public Class Form4
     End Sub
 
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
-        ' Free score from TextBox1; an empty box clears the score.
+        ' Free score from TextBox1; an empty box clears the score, and text that isn't a whole
+        ' number scores nothing.
         Dim tokuten As Integer
         If TextBox1.Text = "" Then
             tokuten = -1
-        Else
-            tokuten = Integer.Parse(TextBox1.Text)
+        ElseIf Not Integer.TryParse(TextBox1.Text, tokuten) Then
+            Exit Sub
         End If
         TokutenTukeru(tokuten)
     End Sub
@@ -1247,8 +1249,8 @@ Public Class Form4
         Dim tokuten As Integer
         If TextBox2.Text = "" Then
             tokuten = -1
-        Else
-            tokuten = Integer.Parse(TextBox2.Text)
+        ElseIf Not Integer.TryParse(TextBox2.Text, tokuten) Then
+            Exit Sub
         End If
         TokutenTukeru(tokuten)
     End Sub
@@ -1283,12 +1285,14 @@ Public Class Form4
 
     Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         ' Each click scales by 1.2, so two clicks give 1.44. Only the current page is resized.
+        If NowTrade = -1 Then Exit Sub
         Bairitu = Bairitu * 1.2
         ChangeGroupSize(NowTrade)
         Refresh()
     End Sub
 
     Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
+        If NowTrade = -1 Then Exit Sub
         Bairitu = Bairitu / 1.2
         ChangeGroupSize(NowTrade)
         Refresh()
@@ -1297,7 +1301,7 @@ Public Class Form4
 
     ''' <summary>
     ''' An empty TextBox4 shows only unscored students; otherwise only students whose score equals
-    ''' the number are shown. Other pages are untouched.
+    ''' the number are shown, and none when it isn't a whole number. Other pages are untouched.
     ''' </summary>
     Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
         RemoveKiritoriMondaiFromSight()
@@ -1312,7 +1316,9 @@ Public Class Form4
                 End If
             Next
         Else
-            Dim ts As Integer = TextBox4.Text
+            Dim ts As Integer
+            ' No score is negative, so -1 matches none.
+            If Not Integer.TryParse(TextBox4.Text, ts) Then ts = -1
             For i As Integer = ViewStartIndex(NowPage) To ViewEndIndex(NowPage)
                 If intPoint(i) = Nothing Then
                     booInSight(i) = 0
@@ -1376,6 +1382,7 @@ Public Class Form4
         ' Moves on only when more than 90 students remain from the current page onward. Example
         ' with Ninzu 200: from page 1, 200 remain, so it goes to page 2. From page 2, 110 remain,
         ' so it goes to page 3. From page 3, only 20 remain, so it stays.
+        If NowTrade = -1 Then Exit Sub
         i = Integer.Parse(LabelNowPage.Text) - 1
         j = Ninzu - (i) * OnePageIndex
         If CDbl(j) > OnePageIndex Then

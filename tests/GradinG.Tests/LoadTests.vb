@@ -20,6 +20,7 @@ Public Class LoadTests
                  Answer("一番はじめに名前欄を切り取って下さい。", "OK"),
                  Check(Sub() Assert.All({1, 2, 3}, Sub(n) Assert.Equal(New Size(300, 400), Size(n)))),
                  Drag(f2.PictureBox1, 300, 20, 400, 60), Drag(f2.PictureBox1, 300, 200, 380, 260),
+                 Check(Sub() Mouse(f2.PictureBox1, "OnMouseUp", 350, 300, MouseButtons.Right)),
                  Check(Sub() kept = Lines("ini/zahyou.txt")),
                  Drag(f2.PictureBox1, 350, 400, 420, 450),
                  Check(Sub() Assert.Equal(3, Lines("ini/zahyou.txt").Length)),

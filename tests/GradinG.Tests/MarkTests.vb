@@ -60,6 +60,8 @@ Public Class MarkTests
                  Click(f4.Button10), Check(Sub() Assert.Equal({0, 1, 2}, Shown4())),
                  Check(Sub() f4.TextBox4.Text = "5"), Click(f4.Button17),
                  Check(Sub() Assert.Equal({2}, Shown4())),
+                 Check(Sub() f4.TextBox4.Text = "abc"), Click(f4.Button17),
+                 Check(Sub() Assert.Empty(Shown4())),
                  Check(Sub() f4.TextBox4.Text = ""), Click(f4.Button17),
                  Check(Sub() Assert.Equal({1}, Shown4())),
                  Click(Sub() f4.Close()))
@@ -67,17 +69,43 @@ Public Class MarkTests
     End Sub
 
     <Fact>
-    Public Sub PaintModePastesTheEditBackIntoTheSheetInBMode()
+    Public Sub TextThatIsNoScoreLeavesTheScores()
+        Prepare(3, Zahyou, {"A", "B", "C"})
+        File.WriteAllLines(Test & "/ini/001.txt", {"3$", "$", "5$"})
+        Dim f4 = G.Forms.Form4
+        Dim box = Function() G.Forms.Form4.FlowLayoutPanel2.Controls("MyGroupBox0").Controls("MyTensuuBox0")
+        OpenTest(Click(G.Forms.Form1.Button4), Shown(f4), Click(Sub() Question(1).PerformClick()), Click(f4.Button10),
+                 Check(Sub()
+                           box().Text = "x"
+                           Raise(box(), "OnLeave", EventArgs.Empty)
+                           Assert.Equal("3", box().Text)
+                       End Sub),
+                 Click(Sub() Raise(Crop(1), "OnClick", EventArgs.Empty)),
+                 Check(Sub() f4.TextBox1.Text = "x"), Click(f4.Button8),
+                 Click(Sub() f4.Close()))
+        Assert.Equal({"3$", "$", "5$"}, File.ReadAllLines(Test & "/ini/001.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub ZoomAndPagingBeforeAQuestionLeaveThePage()
+        Prepare(91, Zahyou, Enumerable.Range(1, 91).Select(Function(n) "N" & n).ToArray())
+        Dim f4 = G.Forms.Form4
+        OpenTest(Click(G.Forms.Form1.Button4), Shown(f4), Click(f4.Button13), Click(f4.Button14), Click(f4.ButtonNext),
+                 Check(Sub() Assert.Equal("1", f4.LabelNowPage.Text)),
+                 Click(Sub() f4.Close()))
+    End Sub
+
+    <Fact>
+    Public Sub PaintModePastesTheEditBackIntoTheSheet()
         Prepare(2, Zahyou, {"A", "B"})
         Dim f1 = G.Forms.Form1, f4 = G.Forms.Form4
         Dim before As Color
         Using b As New Bitmap(Test & "/touan/002.png")
             before = b.GetPixel(52, 102)
         End Using
-        OpenTest(Check(Sub() f1.CheckBox1.Checked = True),
-                 Click(f1.Button4), Shown(f4), Click(Sub() Question(1).PerformClick()),
+        OpenTest(Click(f1.Button4), Shown(f4), Click(Sub() Question(1).PerformClick()),
                  Click(f4.Button11), Click(Sub() Raise(Crop(1), "OnClick", EventArgs.Empty)),
-                 Check(Sub() Assert.True(File.Exists(Test & "/ini/001_B_used.txt"))),
+                 Check(Sub() Assert.True(File.Exists(Test & "/ini/001_used.txt"))),
                  Click(Sub() f4.Close()))
         Assert.Equal(Color.White.ToArgb(), before.ToArgb())
         Using b As New Bitmap(Test & "/touan/002.png")

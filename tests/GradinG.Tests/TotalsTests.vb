@@ -63,6 +63,15 @@ Public Class TotalsTests
     End Sub
 
     <Fact>
+    Public Sub BModeBeforeTheAResultsExportsTheBTableAlone()
+        Scored("001_B", "3$", "1$", "002_B", "2$", "4$")
+        Dim f1 = G.Forms.Form1
+        OpenTest(Check(Sub() f1.CheckBox1.Checked = True), Click(f1.Button5), Answer(Done, "OK"))
+        Assert.Equal(File.ReadAllBytes(Test & "/seiseki_B.csv"), File.ReadAllBytes(Desktop & "/数学_B.csv"))
+        Assert.False(File.Exists(Desktop & "/数学_B_比較.csv"))
+    End Sub
+
+    <Fact>
     Public Sub AnonymisingWhitensTheNameAreaOnYesOnly()
         Prepare(2, Zahyou, {"A", "B"})
         Dim f1 = G.Forms.Form1
