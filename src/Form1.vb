@@ -152,13 +152,8 @@ Public Class Form1
 
         Debug.Print("Show Form4")
         ' B mode hides paint mode and comments; the next opening without it shows them again.
-        If CheckBox1.Checked = True Then
-            Form4.Button11.Visible = False
-            Form4.Button12.Visible = False
-        Else
-            Form4.Button11.Visible = True
-            Form4.Button12.Visible = True
-        End If
+        Form4.Button11.Visible = Not CheckBox1.Checked
+        Form4.Button12.Visible = Not CheckBox1.Checked
         Form4.ShowDialog(Me)
     End Sub
 
