@@ -51,13 +51,21 @@ Public Class MarkTests
     End Sub
 
     <Fact>
-    Public Sub HideScoredAndExtractByScoreShowTheRightGroups()
+    Public Sub HideScoredAndExtractByScoreShowTheRightGroupsAndTextThatIsNoScoreLeavesTheScores()
         Prepare(3, Zahyou, {"A", "B", "C"})
         File.WriteAllLines(Test & "/ini/001.txt", {"3$", "$", "5$"})
         Dim f4 = G.Forms.Form4
+        Dim box = Function() G.Forms.Form4.FlowLayoutPanel2.Controls("MyGroupBox0").Controls("MyTensuuBox0")
         OpenTest(Click(G.Forms.Form1.Button4), Shown(f4), Click(Sub() Question(1).PerformClick()),
                  Check(Sub() Assert.Equal({1}, Shown4())),
                  Click(f4.Button10), Check(Sub() Assert.Equal({0, 1, 2}, Shown4())),
+                 Check(Sub()
+                           box().Text = "x"
+                           Raise(box(), "OnLeave", EventArgs.Empty)
+                           Assert.Equal("3", box().Text)
+                       End Sub),
+                 Click(Sub() Raise(Crop(1), "OnClick", EventArgs.Empty)),
+                 Check(Sub() f4.TextBox1.Text = "x"), Click(f4.Button8),
                  Check(Sub() f4.TextBox4.Text = "5"), Click(f4.Button17),
                  Check(Sub() Assert.Equal({2}, Shown4())),
                  Check(Sub() f4.TextBox4.Text = "abc"), Click(f4.Button17),
@@ -66,23 +74,6 @@ Public Class MarkTests
                  Check(Sub() Assert.Equal({1}, Shown4())),
                  Click(Sub() f4.Close()))
         Assert.False(File.Exists(Test & "/ini/001_used.txt"))
-    End Sub
-
-    <Fact>
-    Public Sub TextThatIsNoScoreLeavesTheScores()
-        Prepare(3, Zahyou, {"A", "B", "C"})
-        File.WriteAllLines(Test & "/ini/001.txt", {"3$", "$", "5$"})
-        Dim f4 = G.Forms.Form4
-        Dim box = Function() G.Forms.Form4.FlowLayoutPanel2.Controls("MyGroupBox0").Controls("MyTensuuBox0")
-        OpenTest(Click(G.Forms.Form1.Button4), Shown(f4), Click(Sub() Question(1).PerformClick()), Click(f4.Button10),
-                 Check(Sub()
-                           box().Text = "x"
-                           Raise(box(), "OnLeave", EventArgs.Empty)
-                           Assert.Equal("3", box().Text)
-                       End Sub),
-                 Click(Sub() Raise(Crop(1), "OnClick", EventArgs.Empty)),
-                 Check(Sub() f4.TextBox1.Text = "x"), Click(f4.Button8),
-                 Click(Sub() f4.Close()))
         Assert.Equal({"3$", "$", "5$"}, File.ReadAllLines(Test & "/ini/001.txt"))
     End Sub
 
