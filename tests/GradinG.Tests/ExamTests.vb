@@ -1,6 +1,6 @@
 Imports G = Gradin_G.My.MyProject
 
-''' <summary>Job 19: the program run from a folder whose path holds 入試 leaves only marking.</summary>
+''' <summary>The program run from a folder whose path holds 入試 leaves only marking.</summary>
 Public Class ExamTests
     <Fact>
     Public Sub EntranceExamModeLeavesOnlyMarking()

@@ -1,6 +1,6 @@
 Imports G = Gradin_G.My.MyProject
 
-''' <summary>Jobs 6, 7 and 12: loading the sheets, marking the areas, undo, resizing from marking.</summary>
+''' <summary>Loading the sheets, marking the areas, undo, resizing from marking.</summary>
 Public Class LoadTests
     Private Shared Function Size(n As Integer) As Size
         Using img = Gradin_G.Form1.CreateImage(Test & "/touan/" & String.Format("{0:D3}", n) & ".png")

@@ -1,6 +1,6 @@
 Imports G = Gradin_G.My.MyProject
 
-''' <summary>Jobs 11 and 13: marking in Form4, and paint mode.</summary>
+''' <summary>Marking in Form4, and paint mode.</summary>
 Public Class MarkTests
     Private Shared ReadOnly Zahyou As String() = {"10,10,100,30", "50,100,80,40", "200,150,80,40"}
 

@@ -1,6 +1,6 @@
 Imports G = Gradin_G.My.MyProject
 
-''' <summary>Job 8: assigning names in Form3.</summary>
+''' <summary>Assigning names in Form3.</summary>
 Public Class NamesTests
     Private Shared ReadOnly Zahyou As String() = {"10,10,100,30", "50,100,80,40"}
 

@@ -1,6 +1,6 @@
 Imports G = Gradin_G.My.MyProject
 
-''' <summary>Jobs 1 to 5 and 20: the start screen, its tests, registration and closing.</summary>
+''' <summary>The start screen, its tests, registration and closing.</summary>
 Public Class StartTests
     Private Shared Function Table() As String()
         Return File.ReadAllLines(Dir & "/table.txt", Text.Encoding.GetEncoding("shift_jis"))

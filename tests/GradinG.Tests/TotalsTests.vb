@@ -1,6 +1,6 @@
 Imports G = Gradin_G.My.MyProject
 
-''' <summary>Jobs 10 and 14 to 18: totals, marked sheets, B mode, preview, output settings, anonymising.</summary>
+''' <summary>Totals, marked sheets, B mode, preview, output settings, anonymising.</summary>
 Public Class TotalsTests
     Private Shared ReadOnly Zahyou As String() = {"10,10,100,30", "50,100,80,40", "200,150,80,40"}
     Private Const Done As String = "成績表をデスクトップに出力しました。"
