@@ -33,7 +33,7 @@ Public Class Form4
     ''' 1-based number of the open question, as shown on its button. It stays -1 until one is
     ''' opened, so the "&gt; 0" checks skip saving.
     ''' </summary>
-    Private NowTrade As Integer
+    Private NowMondai As Integer
     'ダイアログ用
     Private message As String
     ''' <summary>
@@ -262,10 +262,10 @@ Public Class Form4
     ''' = 253 wide and 60 + 70 = 130 high, with the comment box at y 105 and the score box at y 82.
     ''' Without comments the group is 253×100.
     ''' </summary>
-    Private Sub ChangeGroupSize(ByVal NowTrade As Integer)
+    Private Sub ChangeGroupSize(ByVal NowMondai As Integer)
 
-        Dim w As Integer = PicPosition(NowTrade, 2)
-        Dim h As Integer = PicPosition(NowTrade, 3)
+        Dim w As Integer = PicPosition(NowMondai, 2)
+        Dim h As Integer = PicPosition(NowMondai, 3)
 
         ' Assigning a Double to an Integer rounds, with halves going to the even number.
         Dim ww As Integer = w * Bairitu
@@ -332,14 +332,14 @@ Public Class Form4
     ''' Loads a full page image for every student on the page, which is slow. The loading label is
     ''' shown, and Refresh forces it to paint before the loop starts.
     ''' </summary>
-    Private Sub ChangeGroupPic(ByVal NowTrade As Integer)
+    Private Sub ChangeGroupPic(ByVal NowMondai As Integer)
         Label3.Visible = True
         Refresh()
 
-        Dim x As Integer = PicPosition(NowTrade, 0)
-        Dim y As Integer = PicPosition(NowTrade, 1)
-        Dim w As Integer = PicPosition(NowTrade, 2)
-        Dim h As Integer = PicPosition(NowTrade, 3)
+        Dim x As Integer = PicPosition(NowMondai, 0)
+        Dim y As Integer = PicPosition(NowMondai, 1)
+        Dim w As Integer = PicPosition(NowMondai, 2)
+        Dim h As Integer = PicPosition(NowMondai, 3)
 
         Dim targetArea As Rectangle = New Rectangle(x, y, w, h)
         Dim sourceArea As Rectangle = New Rectangle(0, 0, w, h)
@@ -425,14 +425,14 @@ Public Class Form4
     ''' Writes one line per student, "score$comment", and overwrites the file in full each time.
     ''' Only the current page's lines are echoed into the message log.
     ''' </summary>
-    Private Sub WritetoKiritoriSaitenFile(ByVal NowTrade As Integer)
-        Dim sw As New StreamWriter(KiritoriSaitenFileName(NowTrade), False)
-        AddMessage("[WritetoKiritoriSaitenFile]" + String.Format("{0:D3}", NowTrade))
+    Private Sub WritetoKiritoriSaitenFile(ByVal NowMondai As Integer)
+        Dim sw As New StreamWriter(KiritoriSaitenFileName(NowMondai), False)
+        AddMessage("[WritetoKiritoriSaitenFile]" + String.Format("{0:D3}", NowMondai))
         For i As Integer = 0 To Ninzu - 1
             Dim tn As DateTime = DateTime.Now
             sw.WriteLine(intPoint(i) + "$" + strComment(i))
             If i >= ViewStartIndex(NowPage) And i <= ViewEndIndex(NowPage) Then
-                AddMessage("[" + tn.ToString("yyyy/MM/dd HH:mm:ss") + "]" + String.Format("{0:D3}", NowTrade) + ":" + CStr(i) + "->" + intPoint(i) + "$" + strComment(i))
+                AddMessage("[" + tn.ToString("yyyy/MM/dd HH:mm:ss") + "]" + String.Format("{0:D3}", NowMondai) + ":" + CStr(i) + "->" + intPoint(i) + "$" + strComment(i))
             End If
         Next
         sw.Close()
@@ -445,10 +445,10 @@ Public Class Form4
     ''' text after a second "$" is not read back. A missing file resets the whole question to
     ''' unscored with empty comments.
     ''' </summary>
-    Private Sub ReadfromKiritoriSaitenFile(ByVal NowTrade As Integer)
-        If File.Exists(KiritoriSaitenFileName(NowTrade)) Then
-            AddMessage("[ReadfromKiritoriSaitenFile]" + String.Format("{0:D3}", NowTrade))
-            Dim sr As New StreamReader(KiritoriSaitenFileName(NowTrade))
+    Private Sub ReadfromKiritoriSaitenFile(ByVal NowMondai As Integer)
+        If File.Exists(KiritoriSaitenFileName(NowMondai)) Then
+            AddMessage("[ReadfromKiritoriSaitenFile]" + String.Format("{0:D3}", NowMondai))
+            Dim sr As New StreamReader(KiritoriSaitenFileName(NowMondai))
             For i As Integer = 0 To Ninzu - 1
                 Dim read As String = sr.ReadLine()
                 AddMessage(read)
@@ -554,9 +554,9 @@ Public Class Form4
     ''' Re-reads the file before setting this question's entry, so flags written by other users
     ''' since the form loaded are kept.
     ''' </summary>
-    Private Sub KanryoFileKousin(ByVal NowTrade As Integer)
+    Private Sub KanryoFileKousin(ByVal NowMondai As Integer)
         ReadfromKanryoFile()
-        Kanryo(NowTrade - 1) = KanryoCheck()
+        Kanryo(NowMondai - 1) = KanryoCheck()
         WritetoKanryoFile()
     End Sub
 
@@ -577,8 +577,8 @@ Public Class Form4
 #End Region
 #Region "変数の初期化等"
 
-    Private Function KiritoriUsedFileExist(ByVal NowTrade As Integer) As Boolean
-        Return File.Exists(KiritoriUsedFileName(NowTrade))
+    Private Function KiritoriUsedFileExist(ByVal NowMondai As Integer) As Boolean
+        Return File.Exists(KiritoriUsedFileName(NowMondai))
     End Function
 
     Private Sub ResetIsSelected()
@@ -612,10 +612,10 @@ Public Class Form4
     End Sub
 
     Private Sub SetNowTradeText()
-        If NowTrade < 0 Then
+        If NowMondai < 0 Then
             Label2.Text = ""
         Else
-            Label2.Text = String.Format("{0:D3}", NowTrade)
+            Label2.Text = String.Format("{0:D3}", NowMondai)
         End If
 
     End Sub
@@ -720,20 +720,20 @@ Public Class Form4
 
 #End Region
 #Region "パス系"
-    Private Function KiritoriSaitenFileName(ByVal NowTrade As Integer) As String
-        Return MyPath + "\ini\" + String.Format("{0:D3}", NowTrade) + Bmode + ".txt"
+    Private Function KiritoriSaitenFileName(ByVal NowMondai As Integer) As String
+        Return MyPath + "\ini\" + String.Format("{0:D3}", NowMondai) + Bmode + ".txt"
     End Function
 
-    Private Function KiritoriFolderName(ByVal NowTrade As Integer) As String
-        Return MyPath + "\kiritori\" + String.Format("{0:D3}", NowTrade)
+    Private Function KiritoriFolderName(ByVal NowMondai As Integer) As String
+        Return MyPath + "\kiritori\" + String.Format("{0:D3}", NowMondai)
     End Function
 
     Private Function KanryoFileName() As String
         Return MyPath + "\ini\kanryo" + Bmode + ".txt"
     End Function
 
-    Private Function KiritoriUsedFileName(ByVal NowTrade As Integer) As String
-        Return MyPath + "\ini\" + String.Format("{0:D3}", NowTrade) + Bmode + "_used.txt"
+    Private Function KiritoriUsedFileName(ByVal NowMondai As Integer) As String
+        Return MyPath + "\ini\" + String.Format("{0:D3}", NowMondai) + Bmode + "_used.txt"
     End Function
 #End Region
 #Region "採点済みを表示か否かのやつら"
@@ -840,13 +840,13 @@ Public Class Form4
     ''' and the question would stay blocked for everyone.
     ''' </summary>
     Private Sub Form4_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        If NowTrade > 0 Then
-            WritetoKiritoriSaitenFile(NowTrade)
+        If NowMondai > 0 Then
+            WritetoKiritoriSaitenFile(NowMondai)
             If KanryoCheck() = 1 Then
-                KanryoFileKousin(NowTrade)
+                KanryoFileKousin(NowMondai)
             End If
             RemoveKiritoriMondaiFromSight()
-            DeleteKiritoriUsedFile(NowTrade)
+            DeleteKiritoriUsedFile(NowMondai)
             ResetIsSelected()
             ResetNowPage()
             DisposeAll()
@@ -866,7 +866,7 @@ Public Class Form4
         Bmode = Form1.GetBmode()
         Ninzu = Form3.GetNinzu()
         Mondaisuu = GetMondaisuu()
-        NowTrade = -1
+        NowMondai = -1
         ResetNowPage()
         SaitenzumiHihyoujiKirikae("ON")
         SetNowTradeText()
@@ -927,13 +927,13 @@ Public Class Form4
         Else
             ' Saves the question being left and marks it complete if every student is scored. It
             ' then releases the _used file and returns to page 1.
-            If NowTrade > 0 Then
-                WritetoKiritoriSaitenFile(NowTrade)
+            If NowMondai > 0 Then
+                WritetoKiritoriSaitenFile(NowMondai)
                 If KanryoCheck() = 1 Then
-                    KanryoFileKousin(NowTrade)
+                    KanryoFileKousin(NowMondai)
                 End If
                 RemoveKiritoriMondaiFromSight()
-                DeleteKiritoriUsedFile(NowTrade)
+                DeleteKiritoriUsedFile(NowMondai)
                 ResetIsSelected()
                 ColoringSelectedAll()
                 ResetNowPage()
@@ -944,9 +944,9 @@ Public Class Form4
 
             Bairitu = 1.0
 
-            NowTrade = ClickedMondai
+            NowMondai = ClickedMondai
 
-            ShowMondai(NowTrade)
+            ShowMondai(NowMondai)
 
         End If
 
@@ -1008,10 +1008,10 @@ Public Class Form4
         Else
 
 
-            Dim x As Integer = Int32.Parse(PicPosition(NowTrade, 0))
-            Dim y As Integer = Int32.Parse(PicPosition(NowTrade, 1))
-            Dim w As Integer = Int32.Parse(PicPosition(NowTrade, 2))
-            Dim h As Integer = Int32.Parse(PicPosition(NowTrade, 3))
+            Dim x As Integer = Int32.Parse(PicPosition(NowMondai, 0))
+            Dim y As Integer = Int32.Parse(PicPosition(NowMondai, 1))
+            Dim w As Integer = Int32.Parse(PicPosition(NowMondai, 2))
+            Dim h As Integer = Int32.Parse(PicPosition(NowMondai, 3))
 
             Dim TogifileName As String = Form1.tempdirectry & "/temp.png"
 
@@ -1130,11 +1130,11 @@ Public Class Form4
 
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         ' Nothing can be re-filtered before a question is opened.
-        If NowTrade = -1 Then Exit Sub
+        If NowMondai = -1 Then Exit Sub
 
         SaitenzumiHihyoujiHanten()
-        ChangeGroupSize(NowTrade)
-        ChangeGroupPic(NowTrade)
+        ChangeGroupSize(NowMondai)
+        ChangeGroupPic(NowMondai)
         RemoveSetPutInSight()
     End Sub
 
@@ -1195,7 +1195,7 @@ Public Class Form4
         Next
         SetPointtoBox()
         SetCommenttoBox()
-        WritetoKiritoriSaitenFile(NowTrade)
+        WritetoKiritoriSaitenFile(NowMondai)
         CountEachPoint()
         RemoveSetPutInSight()
     End Sub
@@ -1285,16 +1285,16 @@ Public Class Form4
 
     Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         ' Each click scales by 1.2, so two clicks give 1.44. Only the current page is resized.
-        If NowTrade = -1 Then Exit Sub
+        If NowMondai = -1 Then Exit Sub
         Bairitu = Bairitu * 1.2
-        ChangeGroupSize(NowTrade)
+        ChangeGroupSize(NowMondai)
         Refresh()
     End Sub
 
     Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
-        If NowTrade = -1 Then Exit Sub
+        If NowMondai = -1 Then Exit Sub
         Bairitu = Bairitu / 1.2
-        ChangeGroupSize(NowTrade)
+        ChangeGroupSize(NowMondai)
         Refresh()
 
     End Sub
@@ -1369,8 +1369,8 @@ Public Class Form4
             LabelNowPage.Text = i - 1 + 1
             NowPage = i - 1
 
-            ChangeGroupSize(NowTrade)
-            ChangeGroupPic(NowTrade)
+            ChangeGroupSize(NowMondai)
+            ChangeGroupPic(NowMondai)
             RemoveSetPutInSight()
         End If
         Refresh()
@@ -1382,7 +1382,7 @@ Public Class Form4
         ' Moves on only when more than 90 students remain from the current page onward. Example
         ' with Ninzu 200: from page 1, 200 remain, so it goes to page 2. From page 2, 110 remain,
         ' so it goes to page 3. From page 3, only 20 remain, so it stays.
-        If NowTrade = -1 Then Exit Sub
+        If NowMondai = -1 Then Exit Sub
         i = Integer.Parse(LabelNowPage.Text) - 1
         j = Ninzu - (i) * OnePageIndex
         If CDbl(j) > OnePageIndex Then
@@ -1390,8 +1390,8 @@ Public Class Form4
             Debug.Print(CDbl(LabelNowPage.Text) = i + 1 + 1)
             NowPage = i + 1
 
-            ChangeGroupSize(NowTrade)
-            ChangeGroupPic(NowTrade)
+            ChangeGroupSize(NowMondai)
+            ChangeGroupPic(NowMondai)
             RemoveSetPutInSight()
         Else
             ' too much Talk,too little action
@@ -1435,8 +1435,8 @@ Public Class Form4
         End If
         ' Re-lays out only when a question is open; otherwise the new setting takes effect at the
         ' next ChangeGroupSize.
-        If NowTrade > 0 Then
-            ChangeGroupSize(NowTrade)
+        If NowMondai > 0 Then
+            ChangeGroupSize(NowMondai)
         End If
     End Sub
 
