@@ -341,8 +341,8 @@ Public Class Form4
         Dim w As Integer = PicPosition(NowMondai, 2)
         Dim h As Integer = PicPosition(NowMondai, 3)
 
-        Dim targetArea As Rectangle = New Rectangle(x, y, w, h)
-        Dim sourceArea As Rectangle = New Rectangle(0, 0, w, h)
+        Dim sourceArea As Rectangle = New Rectangle(x, y, w, h)
+        Dim targetArea As Rectangle = New Rectangle(0, 0, w, h)
 
         For i As Integer = ViewStartIndex(NowPage) To ViewEndIndex(NowPage)
             Dim tmp As Bitmap = New Bitmap(w, h)
@@ -350,10 +350,7 @@ Public Class Form4
             ' Must run before the Bitmap below is created, because that reads the temp copy.
             PreparePic(i)
             Dim k As Bitmap = New Bitmap(Form1.tempdirectry + "/" + String.Format("{0:D3}", i + 1) + ".tmp")
-            ' DrawImage takes the destination rectangle first. The crop at (x, y, w, h) of the
-            ' full page is drawn into (0, 0, w, h) of the new bitmap, whatever the variable names
-            ' suggest.
-            Gr.DrawImage(k, sourceArea, targetArea, GraphicsUnit.Pixel)
+            Gr.DrawImage(k, targetArea, sourceArea, GraphicsUnit.Pixel)
             If KiritoriPictureBox(i).Image IsNot Nothing Then KiritoriPictureBox(i).Image.Dispose()
             KiritoriPictureBox(i).Image = tmp
             Gr.Dispose()
@@ -1045,13 +1042,13 @@ Public Class Form4
         Dim tmp As Bitmap = New Bitmap(w, h)
         Dim Gr As Graphics = Graphics.FromImage(tmp)
 
-        Dim targetArea As Rectangle = New Rectangle(x, y, w, h)
-        Dim sourceArea As Rectangle = New Rectangle(0, 0, targetArea.Width, targetArea.Height)
+        Dim sourceArea As Rectangle = New Rectangle(x, y, w, h)
+        Dim targetArea As Rectangle = New Rectangle(0, 0, sourceArea.Width, sourceArea.Height)
 
         Dim j As Integer = n + 1
         Dim k As Bitmap = New Bitmap(Form1.tempdirectry + "/" + String.Format("{0:D3}", (j)) + ".tmp")
 
-        Gr.DrawImage(k, sourceArea, targetArea, GraphicsUnit.Pixel)
+        Gr.DrawImage(k, targetArea, sourceArea, GraphicsUnit.Pixel)
         KiritoriPictureBox(n).Image = tmp
 
         Gr.Dispose()
@@ -1063,13 +1060,13 @@ Public Class Form4
         Dim tmp As Bitmap = New Bitmap(w, h)
         Dim Gr As Graphics = Graphics.FromImage(tmp)
 
-        Dim targetArea As Rectangle = New Rectangle(x, y, w, h)
-        Dim sourceArea As Rectangle = New Rectangle(0, 0, targetArea.Width, targetArea.Height)
+        Dim sourceArea As Rectangle = New Rectangle(x, y, w, h)
+        Dim targetArea As Rectangle = New Rectangle(0, 0, sourceArea.Width, sourceArea.Height)
 
         Dim j As Integer = n + 1
         Dim k As Bitmap = New Bitmap(Form1.tempdirectry + "/" + String.Format("{0:D3}", (j)) + ".tmp")
 
-        Gr.DrawImage(k, sourceArea, targetArea, GraphicsUnit.Pixel)
+        Gr.DrawImage(k, targetArea, sourceArea, GraphicsUnit.Pixel)
         tmp.Save(filename, System.Drawing.Imaging.ImageFormat.Png)
         k.Dispose()
         Gr.Dispose()
