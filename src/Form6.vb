@@ -162,12 +162,9 @@ Public Class Form6
         sw.WriteLine("15")
         sw.Dispose()
     End Sub
-    ''' <summary>
-    ''' Receives the folder number, not a test name.
-    ''' </summary>
-    Private Sub Makegini(ByVal ntestname As String)
-        System.IO.Directory.CreateDirectory(GGPath & "/" & ntestname & "/ini")
-        Dim sw As New IO.StreamWriter(GGPath & "/" & ntestname & "/g.ini", False, System.Text.Encoding.GetEncoding("shift_jis"))
+    Private Sub Makegini(ByVal foldernumber As String)
+        System.IO.Directory.CreateDirectory(GGPath & "/" & foldernumber & "/ini")
+        Dim sw As New IO.StreamWriter(GGPath & "/" & foldernumber & "/g.ini", False, System.Text.Encoding.GetEncoding("shift_jis"))
         'デフォルト値
         sw.WriteLine("MS ゴシック")
         sw.WriteLine("20")
