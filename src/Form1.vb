@@ -195,59 +195,56 @@ Public Class Form1
         '&&&&&&&&'g.iniを読み込む   &&&&&&&&&&&&&&&&
 
         Dim IniFilePath As String
-        Dim infstr As String
-        Dim F1 As String
-        Dim F2 As String
-        Dim F3 As String
-        Dim D1 As String
-        Dim D2 As String
-        Dim I1 As Integer
-        Dim I2 As Integer
-        Dim I3 As Integer
-        Dim I4 As Integer
-        Dim I5 As Integer
-        Dim I6 As Integer
-        Dim I7 As Integer
-        Dim I8 As Integer
-        Dim I9 As Integer
+        Dim ScoreFontName As String
+        Dim ScorePrefix As String
+        Dim ScoreSuffix As String
+        Dim CommentFontName As String
+        Dim TotalFontName As String
+        Dim ScoreSize As Integer
+        Dim CommentSize As Integer
+        Dim TotalSize As Integer
+        Dim ScoreRight As Integer
+        Dim ScoreUp As Integer
+        Dim CommentRight As Integer
+        Dim CommentUp As Integer
+        Dim TotalRight As Integer
+        Dim TotalUp As Integer
         Dim tatemoji As Boolean
 
         IniFilePath = MyPath & "/g.ini"
         Dim Enc As System.Text.Encoding = System.Text.Encoding.GetEncoding("shift_jis")
 
         Dim aLines() As String = System.IO.File.ReadAllLines(IniFilePath, Enc)
-        IniFilePath = Nothing
-        F1 = aLines(0)
-        I1 = Integer.Parse(aLines(1))
-        F2 = aLines(2)
-        F3 = aLines(3)
-        I4 = Integer.Parse(aLines(4))
-        I5 = Integer.Parse(aLines(5))
-        D1 = aLines(6)
-        I2 = Integer.Parse(aLines(7))
-        I6 = Integer.Parse(aLines(8))
-        I7 = Integer.Parse(aLines(9))
-        D2 = aLines(10)
-        I3 = Integer.Parse(aLines(11))
-        I8 = Integer.Parse(aLines(12))
-        I9 = Integer.Parse(aLines(13))
+        ScoreFontName = aLines(0)
+        ScoreSize = Integer.Parse(aLines(1))
+        ScorePrefix = aLines(2)
+        ScoreSuffix = aLines(3)
+        ScoreRight = Integer.Parse(aLines(4))
+        ScoreUp = Integer.Parse(aLines(5))
+        CommentFontName = aLines(6)
+        CommentSize = Integer.Parse(aLines(7))
+        CommentRight = Integer.Parse(aLines(8))
+        CommentUp = Integer.Parse(aLines(9))
+        TotalFontName = aLines(10)
+        TotalSize = Integer.Parse(aLines(11))
+        TotalRight = Integer.Parse(aLines(12))
+        TotalUp = Integer.Parse(aLines(13))
         If aLines.Length > 14 Then
             tatemoji = CBool(aLines(14))
             If tatemoji Then
                 ' An "@" before a Windows font name selects its vertical-writing form. It is used
                 ' together with DirectionVertical below.
-                D1 = "@" & D1
+                CommentFontName = "@" & CommentFontName
             End If
         End If
-        aLines = Nothing
 
-        Dim f2s As Font
-        Dim f3s As Font
-        Dim f4s As Font
+        Dim ScoreFont As Font
+        Dim CommentFont As Font
+        Dim TotalFont As Font
 
-        f2s = New Font(F1, I1)
-        f3s = New Font(D1, I2)
-        f4s = New Font(D2, I3)
+        ScoreFont = New Font(ScoreFontName, ScoreSize)
+        CommentFont = New Font(CommentFontName, CommentSize)
+        TotalFont = New Font(TotalFontName, TotalSize)
 
         '&&&&&&&作業&&&&&&&&&&&&&&
 
@@ -340,10 +337,10 @@ Public Class Form1
 
                 If Teiritu(i, k) = "" Then
                 Else
-                    ' The score sits off the box's bottom-right corner: I4 to the right and I5 up.
-                    ' For example, box 100,200,50,30 with I4=5 and I5=20 puts the score at
-                    ' (155,210).
-                    g.DrawString(F2 & Teiritu(i, k) & F3, f2s, System.Drawing.Brushes.Red, xy(0) + xy(2) + I4, xy(1) + xy(3) - I5)
+                    ' The score sits off the box's bottom-right corner: ScoreRight to the right and
+                    ' ScoreUp up. For example, box 100,200,50,30 with ScoreRight=5 and ScoreUp=20 puts
+                    ' the score at (155,210).
+                    g.DrawString(ScorePrefix & Teiritu(i, k) & ScoreSuffix, ScoreFont, System.Drawing.Brushes.Red, xy(0) + xy(2) + ScoreRight, xy(1) + xy(3) - ScoreUp)
                 End If
 
                 Dim param2 As String
@@ -355,15 +352,15 @@ Public Class Form1
                     sf_sample.FormatFlags = StringFormatFlags.DisplayFormatControl
                 End If
 
-                ' The comment is anchored at the box's top-left, I6 to the right and I7 above the
-                ' box.
-                g.DrawString(param2, f3s, System.Drawing.Brushes.Red, xy(0) + I6, xy(1) - I7, sf_sample)
+                ' The comment is anchored at the box's top-left, CommentRight to the right and
+                ' CommentUp above the box.
+                g.DrawString(param2, CommentFont, System.Drawing.Brushes.Red, xy(0) + CommentRight, xy(1) - CommentUp, sf_sample)
             Next
 
 
-            ' The total goes off the name box's bottom-right corner, shifted by I8 and I9, just as
-            ' the scores use I4 and I5.
-            g.DrawString(goukei, f4s, System.Drawing.Brushes.Red, ZahyouX(0) + ZahyouX(2) + I8, ZahyouX(1) + ZahyouX(3) - I9)
+            ' The total goes off the name box's bottom-right corner, shifted by TotalRight and
+            ' TotalUp, just as the scores use ScoreRight and ScoreUp.
+            g.DrawString(goukei, TotalFont, System.Drawing.Brushes.Red, ZahyouX(0) + ZahyouX(2) + TotalRight, ZahyouX(1) + ZahyouX(3) - TotalUp)
             targetimage.Save(MyPath & "/saiten/" & String.Format("{0:D3}", k + 1) & ".jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
             Dim mojiretu As String = ""
             For i = 0 To maxmoncou - 1
@@ -397,20 +394,6 @@ Public Class Form1
 
         Label6.Visible = False
 
-        F1 = Nothing
-        I1 = Nothing
-        F2 = Nothing
-        F3 = Nothing
-        I4 = Nothing
-        I5 = Nothing
-        D1 = Nothing
-        I2 = Nothing
-        I6 = Nothing
-        I7 = Nothing
-        D2 = Nothing
-        I3 = Nothing
-        I8 = Nothing
-        I9 = Nothing
 
         ' In B mode this run has just written seiseki_B.csv. seiseki.csv must come from an earlier
         ' run without B mode, with the same students and questions.
@@ -534,21 +517,20 @@ Public Class Form1
         '&&&&&&&&'g.iniを読み込む   &&&&&&&&&&&&&&&&
 
         Dim IniFilePath As String
-        Dim infstr As String
-        Dim F1 As String
-        Dim F2 As String
-        Dim F3 As String
-        Dim D1 As String
-        Dim D2 As String
-        Dim I1 As Integer
-        Dim I2 As Integer
-        Dim I3 As Integer
-        Dim I4 As Integer
-        Dim I5 As Integer
-        Dim I6 As Integer
-        Dim I7 As Integer
-        Dim I8 As Integer
-        Dim I9 As Integer
+        Dim ScoreFontName As String
+        Dim ScorePrefix As String
+        Dim ScoreSuffix As String
+        Dim CommentFontName As String
+        Dim TotalFontName As String
+        Dim ScoreSize As Integer
+        Dim CommentSize As Integer
+        Dim TotalSize As Integer
+        Dim ScoreRight As Integer
+        Dim ScoreUp As Integer
+        Dim CommentRight As Integer
+        Dim CommentUp As Integer
+        Dim TotalRight As Integer
+        Dim TotalUp As Integer
         Dim tatemoji As Boolean
 
 
@@ -556,37 +538,35 @@ Public Class Form1
         Dim Enc As System.Text.Encoding = System.Text.Encoding.GetEncoding("shift_jis")
 
         Dim aLines() As String = System.IO.File.ReadAllLines(IniFilePath, Enc)
-        IniFilePath = Nothing
-        F1 = aLines(0)
-        I1 = Integer.Parse(aLines(1))
-        F2 = aLines(2)
-        F3 = aLines(3)
-        I4 = Integer.Parse(aLines(4))
-        I5 = Integer.Parse(aLines(5))
-        D1 = aLines(6)
-        I2 = Integer.Parse(aLines(7))
-        I6 = Integer.Parse(aLines(8))
-        I7 = Integer.Parse(aLines(9))
-        D2 = aLines(10)
-        I3 = Integer.Parse(aLines(11))
-        I8 = Integer.Parse(aLines(12))
-        I9 = Integer.Parse(aLines(13))
+        ScoreFontName = aLines(0)
+        ScoreSize = Integer.Parse(aLines(1))
+        ScorePrefix = aLines(2)
+        ScoreSuffix = aLines(3)
+        ScoreRight = Integer.Parse(aLines(4))
+        ScoreUp = Integer.Parse(aLines(5))
+        CommentFontName = aLines(6)
+        CommentSize = Integer.Parse(aLines(7))
+        CommentRight = Integer.Parse(aLines(8))
+        CommentUp = Integer.Parse(aLines(9))
+        TotalFontName = aLines(10)
+        TotalSize = Integer.Parse(aLines(11))
+        TotalRight = Integer.Parse(aLines(12))
+        TotalUp = Integer.Parse(aLines(13))
         If aLines.Length > 14 Then
             tatemoji = CBool(aLines(14))
             If tatemoji Then
-                D1 = "@" & D1
+                CommentFontName = "@" & CommentFontName
             End If
         End If
 
-        aLines = Nothing
 
-        Dim f2s As Font
-        Dim f3s As Font
-        Dim f4s As Font
+        Dim ScoreFont As Font
+        Dim CommentFont As Font
+        Dim TotalFont As Font
 
-        f2s = New Font(F1, I1)
-        f3s = New Font(D1, I2)
-        f4s = New Font(D2, I3)
+        ScoreFont = New Font(ScoreFontName, ScoreSize)
+        CommentFont = New Font(CommentFontName, CommentSize)
+        TotalFont = New Font(TotalFontName, TotalSize)
 
         '&&&&&&&作業&&&&&&&&&&&&&&
 
@@ -624,20 +604,20 @@ Public Class Form1
             Next
 
             j = 0
-            g.DrawString(F2 & "9" & F3, f2s, System.Drawing.Brushes.Red, xy(0) + xy(2) + I4, xy(1) + xy(3) - I5)
+            g.DrawString(ScorePrefix & "9" & ScoreSuffix, ScoreFont, System.Drawing.Brushes.Red, xy(0) + xy(2) + ScoreRight, xy(1) + xy(3) - ScoreUp)
             Dim sf_sample As New StringFormat
             If tatemoji Then
                 sf_sample.FormatFlags = StringFormatFlags.DirectionVertical
             Else
                 sf_sample.FormatFlags = StringFormatFlags.DisplayFormatControl
             End If
-            g.DrawString("阿居あいアイxyz", f3s, System.Drawing.Brushes.Red, xy(0) + I6, xy(1) - I7, sf_sample)
+            g.DrawString("阿居あいアイxyz", CommentFont, System.Drawing.Brushes.Red, xy(0) + CommentRight, xy(1) - CommentUp, sf_sample)
         Loop
 
 
         filestr = Nothing
         goukei = 0
-        g.DrawString("99", f4s, System.Drawing.Brushes.Red, ZahyouX(0) + ZahyouX(2) + I8, ZahyouX(1) + ZahyouX(3) - I9)
+        g.DrawString("99", TotalFont, System.Drawing.Brushes.Red, ZahyouX(0) + ZahyouX(2) + TotalRight, ZahyouX(1) + ZahyouX(3) - TotalUp)
 
         ' The preview, like the blanked scans below, is JPEG data under a .png name. Images are
         ' decoded by content, so later loads still work.
@@ -654,20 +634,6 @@ Public Class Form1
         Erase xy
 
         filestr = Nothing
-        F1 = Nothing
-        I1 = Nothing
-        F2 = Nothing
-        F3 = Nothing
-        I4 = Nothing
-        I5 = Nothing
-        D1 = Nothing
-        I2 = Nothing
-        I6 = Nothing
-        I7 = Nothing
-        D2 = Nothing
-        I3 = Nothing
-        I8 = Nothing
-        I9 = Nothing
     End Sub
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
