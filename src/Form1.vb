@@ -311,7 +311,6 @@ Public Class Form1
 
             filestr = sReader.ReadLine() '条件ファイル内の最初の行を消す
 
-            Dim kakunaisuu As Integer
             For i = 0 To (maxmoncou - 1)
                 filestr = sReader.ReadLine()
                 hairetu = Split(filestr, ",")
@@ -502,7 +501,6 @@ Public Class Form1
         Dim ZahyouX(3) As Integer
         Dim filestr As String
         Dim hairetu() As String
-        Dim k As Integer
         Dim i As Integer
 
         Dim sReader As System.IO.StreamReader
@@ -652,8 +650,6 @@ Public Class Form1
 
     Private Sub Form1_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
-        Dim dt As DateTime
-
         ' nt names the folder under the application directory that holds all of this test's data.
         ' MyPath is built from it below.
         nt = Form6.GGsend
@@ -682,8 +678,6 @@ Public Class Form1
         End If
 
         CreateFolder(tempdirectry)
-
-        Dim s As String = "Execute" & vbCrLf & tempdirectry
 
     End Sub
 
@@ -757,8 +751,6 @@ Public Class Form1
         LabelSagyoutyu.Visible = True
         Refresh()
         Dim filestr As String
-        Dim k As Integer
-        Dim i As Integer
 
         Dim sReader As System.IO.StreamReader
         sReader = New System.IO.StreamReader(MyPath & "\ini\zahyou.txt")

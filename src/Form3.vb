@@ -27,16 +27,15 @@ Public Class Form3
         ' Opens the chosen file with whatever program Windows associates with its extension.
         System.Diagnostics.Process.Start(fn)
     End Sub
-    Public Function GetNinzu()
+    Public Function GetNinzu() As Integer
         ' Only png files directly inside touan are counted. Each one is one sheet.
-        Dim N As Integer = Directory.GetFiles(MyPath & "/touan", "*.png", SearchOption.TopDirectoryOnly).Length
-        Return N
+        Return Directory.GetFiles(MyPath & "/touan", "*.png", SearchOption.TopDirectoryOnly).Length
     End Function
     Public Sub RecMeiboText()
         ' Overwrites meibo.txt in Shift_JIS with one line per sheet. The sheet count is taken
         ' again from the png files.
         Dim sw As New System.IO.StreamWriter(MyPath & "/ini/meibo.txt", False, System.Text.Encoding.GetEncoding("shift_jis"))
-        Ninzu = CInt(GetNinzu())
+        Ninzu = GetNinzu()
         Dim i As Integer
         For i = 0 To Ninzu - 1
             sw.WriteLine(Meiretu(i))
@@ -395,7 +394,7 @@ Public Class Form3
         ' The label shows the page number one-based, while NowPage stays zero-based.
         LabelNowPage.Text = 1
         NowPage = 0
-        Ninzu = CInt(GetNinzu())
+        Ninzu = GetNinzu()
         GetNamePosition()
         MakeNameGroupInstance()
         SetNameGroupSize()

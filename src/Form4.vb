@@ -1,6 +1,5 @@
 Imports System.Windows.Forms.Clipboard
 Imports System.IO
-Imports System.Reflection
 
 ''' <summary>
 ''' Scoring screen for one question at a time: question buttons on the left, one group box per
@@ -513,8 +512,7 @@ Public Class Form4
     ''' questions.
     ''' </summary>
     Public Function GetMondaisuu() As Integer
-        Dim p As Integer = cntLineFromFile(MyPath + "\ini\zahyou.txt")
-        Dim q As Integer = p - 1
+        Dim q As Integer = cntLineFromFile(MyPath + "\ini\zahyou.txt") - 1
         Debug.Print("[GetMondaisuu] " + CStr(q))
 
         Return q
@@ -892,9 +890,7 @@ Public Class Form4
         ChangeMondaiButtonsColor()
         MakeKiritoriGroups()
         '強制処理;本番では基本機能をおとすのだ
-        Dim p As String = My.Application.Info.DirectoryPath
-        Dim appAsm As [Assembly] = System.Reflection.Assembly.GetExecutingAssembly()
-        Dim appName As String = appAsm.Location
+        Dim appName As String = System.Reflection.Assembly.GetExecutingAssembly().Location
         ' When the executable's path contains "入試", paint mode is hidden and disabled, and the
         ' question right-click menu is suppressed.
         If appName.Contains("入試") Then
