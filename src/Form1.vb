@@ -398,8 +398,8 @@ Public Class Form1
         ' run without B mode, with the same students and questions.
         If CheckBox1.Checked = True Then
             If File.Exists(MyPath & "/seiseki.csv") Then
-                Dim srA1 As Object = New StreamReader(MyPath & "/seiseki.csv", System.Text.Encoding.GetEncoding("shift_jis"))
-                Dim srA2 As Object = New StreamReader(MyPath & "/seiseki_B.csv", System.Text.Encoding.GetEncoding("shift_jis"))
+                Dim srA1 As New StreamReader(MyPath & "/seiseki.csv", System.Text.Encoding.GetEncoding("shift_jis"))
+                Dim srA2 As New StreamReader(MyPath & "/seiseki_B.csv", System.Text.Encoding.GetEncoding("shift_jis"))
 
                 Dim kazu(maxninzuu, maxmoncou + 1) As String
                 Dim kazuB(maxninzuu, maxmoncou + 1) As String
@@ -762,7 +762,7 @@ Public Class Form1
         startpoint = New Point(Integer.Parse(hairetu(0)), Integer.Parse(hairetu(1)))
         sizepoint = New Point(Integer.Parse(hairetu(2)), Integer.Parse(hairetu(3)))
 
-        Dim tempimage As System.Drawing.Image = Gradin_G.Form1.CreateImage(MyPath & "\touan\001.png")
+        Dim tempimage As System.Drawing.Image = CreateImage(MyPath & "\touan\001.png")
 
         Dim w As Integer = tempimage.Width
         Dim h As Integer = tempimage.Height
@@ -779,7 +779,7 @@ Public Class Form1
 
 
         For i2 = 1 To ninzu Step 1
-            Dim img As Image = Gradin_G.Form1.CreateImage(MyPath & "/touan/" & String.Format("{0:D3}", i2) & ".png")
+            Dim img As Image = CreateImage(MyPath & "/touan/" & String.Format("{0:D3}", i2) & ".png")
             g.DrawImage(img, New Rectangle(New Point(0, 0), img.Size))
             g.FillRectangle(Brushes.White, startpoint.X, startpoint.Y, sizepoint.X, sizepoint.Y)
             ' Each original scan is overwritten in place, so the blanking cannot be undone.
@@ -790,7 +790,7 @@ Public Class Form1
         ' Rescans in touan_after are blanked too, because Button5 prefers them when they exist.
         If Directory.Exists(MyPath & "/touan_after/") Then
             For i2 = 1 To ninzu Step 1
-                Dim img As Image = Gradin_G.Form1.CreateImage(MyPath & "/touan_after/" & String.Format("{0:D3}", i2) & ".png")
+                Dim img As Image = CreateImage(MyPath & "/touan_after/" & String.Format("{0:D3}", i2) & ".png")
                 g.DrawImage(img, New Rectangle(New Point(0, 0), img.Size))
                 g.FillRectangle(Brushes.White, startpoint.X, startpoint.Y, sizepoint.X, sizepoint.Y)
                 bmp.Save(MyPath & "/touan_after/" & String.Format("{0:D3}", i2) & ".png", ImageFormat.Jpeg)

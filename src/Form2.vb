@@ -259,7 +259,7 @@ Partial Public Class Form2
                 Dim g3 As Graphics = Graphics.FromImage(img)
                 ' Alpha 32 keeps the sheet readable under the shading. Drawing onto img and
                 ' reassigning it keeps every earlier region shaded.
-                Dim br As Object = New SolidBrush(Color.FromArgb(32, Color.Red))
+                Dim br As New SolidBrush(Color.FromArgb(32, Color.Red))
                 g3.FillRectangle(br, s, t, u, v)
                 g3.Dispose()
                 br.Dispose()

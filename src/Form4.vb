@@ -364,7 +364,7 @@ Public Class Form4
     ''' temp copy, including any paint-mode edits.
     ''' </summary>
     Private Sub PreparePic(ByVal k As Integer)
-        Dim kk As Object = Form1.tempdirectry + "\" + String.Format("{0:D3}", k + 1) + ".tmp"
+        Dim kk As String = Form1.tempdirectry + "\" + String.Format("{0:D3}", k + 1) + ".tmp"
         If File.Exists(kk) Then
         Else
             File.Copy(MyPath + "\touan\" + String.Format("{0:D3}", k + 1) + ".png", kk)
@@ -1356,7 +1356,7 @@ Public Class Form4
         ' i is the 0-based current page; on page 1 (i = 0) nothing happens. From label "3", i = 2
         ' and NowPage becomes 1.
         i = Integer.Parse(LabelNowPage.Text) - 1
-        If CDbl(i) = 0 Then
+        If i = 0 Then
             ' too much Talk,too little action
         Else
             LabelNowPage.Text = i - 1 + 1
@@ -1378,7 +1378,7 @@ Public Class Form4
         If NowMondai = -1 Then Exit Sub
         i = Integer.Parse(LabelNowPage.Text) - 1
         j = Ninzu - (i) * OnePageIndex
-        If CDbl(j) > OnePageIndex Then
+        If j > OnePageIndex Then
             LabelNowPage.Text = i + 1 + 1
             Debug.Print(CDbl(LabelNowPage.Text) = i + 1 + 1)
             NowPage = i + 1
