@@ -471,7 +471,7 @@ Public Class Form3
         If NowP = 0 Then
             'Nowページ目がもう先頭ページならば何もしないで戻る
         Else
-            LabelNowPage.Text = NowP - 1 + 1
+            LabelNowPage.Text = NowP
             NowPage = NowP - 1
             Byouga()
         End If
@@ -486,8 +486,7 @@ Public Class Form3
         If Ninzu <= NowP * OnePageIndex + OnePageIndex Then
             'Nowページ目が最終ページならば何もしないで戻る
         Else
-            LabelNowPage.Text = NowP + 1 + 1
-            Debug.Print(CStr(CDbl(LabelNowPage.Text) = NowP + 1 + 1))
+            LabelNowPage.Text = NowP + 2
             NowPage = NowP + 1
             Byouga()
         End If
@@ -501,9 +500,9 @@ Public Class Form3
     ''' </summary>
     Private Function ViewStartIndex(NowPage As Integer) As Integer
         If (Ninzu >= NowPage * OnePageIndex + 1) Then
-            Return NowPage * OnePageIndex + 1 - 1
+            Return NowPage * OnePageIndex
         Else
-            Return Math.Max((NowPage - 1) * OnePageIndex + 1 - 1, 0)
+            Return Math.Max((NowPage - 1) * OnePageIndex, 0)
         End If
     End Function
     ''' <summary>

@@ -676,9 +676,9 @@ Public Class Form4
     ''' </summary>
     Private Function ViewStartIndex(ByVal NowPage As Integer) As Integer
         If Ninzu < NowPage * OnePageIndex + 1 Then
-            Return Math.Max((NowPage - 1) * OnePageIndex + 1 - 1, 0)
+            Return Math.Max((NowPage - 1) * OnePageIndex, 0)
         Else
-            Return NowPage * OnePageIndex + 1 - 1
+            Return NowPage * OnePageIndex
         End If
     End Function
 
@@ -1359,7 +1359,7 @@ Public Class Form4
         If i = 0 Then
             ' too much Talk,too little action
         Else
-            LabelNowPage.Text = i - 1 + 1
+            LabelNowPage.Text = i
             NowPage = i - 1
 
             ChangeGroupSize(NowMondai)
@@ -1379,8 +1379,7 @@ Public Class Form4
         i = Integer.Parse(LabelNowPage.Text) - 1
         j = Ninzu - (i) * OnePageIndex
         If j > OnePageIndex Then
-            LabelNowPage.Text = i + 1 + 1
-            Debug.Print(CDbl(LabelNowPage.Text) = i + 1 + 1)
+            LabelNowPage.Text = i + 2
             NowPage = i + 1
 
             ChangeGroupSize(NowMondai)
