@@ -590,12 +590,12 @@ Public Class Form4
         For i As Integer = ViewStartIndex(NowPage) To ViewEndIndex(NowPage)
             If Button10.Text = "ON" Then
                 If intPoint(i) = Nothing Then
-                    booInSight(i) = -1
+                    booInSight(i) = True
                 Else
                     booInSight(i) = 0
                 End If
             Else
-                booInSight(i) = -1
+                booInSight(i) = True
             End If
 
         Next
@@ -780,11 +780,10 @@ Public Class Form4
 
 
     Private Sub CountEachPoint()
-        Dim inge() As Integer = {0, 0, 0, 0, 0, 0, 0, 0}
-        ReDim inge(7)
+        Dim kosuu() As Integer = {0, 0, 0, 0, 0, 0, 0, 0}
         For i As Integer = 0 To Ninzu - 1
             If intPoint(i) = Nothing Then
-                inge(7) = inge(7) + 1
+                kosuu(7) = kosuu(7) + 1
             Else
                 ' Only 0 to 6 and unscored are tallied; higher scores, such as those from Button8
                 ' or Button9, are left out of the count labels.
@@ -793,20 +792,20 @@ Public Class Form4
                     Continue For
                 End If
                 Dim k As Integer = intPoint(i)
-                inge(k) = inge(k) + 1
+                kosuu(k) = kosuu(k) + 1
             End If
 
         Next
         ' Label4 and Label6–Label11 sit under the 0 to 6 point buttons. Label12, beside "残", shows
         ' the unscored count.
-        Label4.Text = inge(0).ToString
-        Label6.Text = inge(1).ToString
-        Label7.Text = inge(2).ToString
-        Label8.Text = inge(3).ToString
-        Label9.Text = inge(4).ToString
-        Label10.Text = inge(5).ToString
-        Label11.Text = inge(6).ToString
-        Label12.Text = inge(7).ToString
+        Label4.Text = kosuu(0).ToString
+        Label6.Text = kosuu(1).ToString
+        Label7.Text = kosuu(2).ToString
+        Label8.Text = kosuu(3).ToString
+        Label9.Text = kosuu(4).ToString
+        Label10.Text = kosuu(5).ToString
+        Label11.Text = kosuu(6).ToString
+        Label12.Text = kosuu(7).ToString
 
     End Sub
 
