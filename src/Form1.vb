@@ -177,7 +177,7 @@ Public Class Form1
         End If
 
         '&&&&&&&&座標取得&&&&&&&&&&&&&&&&
-        Dim ZahyouX(3) As Integer
+        Dim NamePosition(3) As Integer
         Dim filestr As String
         Dim hairetu() As String
         Dim k As Integer
@@ -189,7 +189,7 @@ Public Class Form1
         sReader.Close()
         hairetu = Split(filestr, ",")
         For i = 0 To 3
-            ZahyouX(i) = Integer.Parse(hairetu(i))
+            NamePosition(i) = Integer.Parse(hairetu(i))
         Next
 
         '&&&&&&&&'g.iniを読み込む   &&&&&&&&&&&&&&&&
@@ -359,7 +359,7 @@ Public Class Form1
 
             ' The total goes off the name box's bottom-right corner, shifted by TotalRight and
             ' TotalUp, just as the scores use ScoreRight and ScoreUp.
-            g.DrawString(goukei, TotalFont, System.Drawing.Brushes.Red, ZahyouX(0) + ZahyouX(2) + TotalRight, ZahyouX(1) + ZahyouX(3) - TotalUp)
+            g.DrawString(goukei, TotalFont, System.Drawing.Brushes.Red, NamePosition(0) + NamePosition(2) + TotalRight, NamePosition(1) + NamePosition(3) - TotalUp)
             targetimage.Save(MyPath & "/saiten/" & String.Format("{0:D3}", k + 1) & ".jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
             Dim mojiretu As String = ""
             For i = 0 To maxmoncou - 1
@@ -498,7 +498,7 @@ Public Class Form1
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         '&&&&&&&&座標取得&&&&&&&&&&&&&&&&
-        Dim ZahyouX(3) As Integer
+        Dim NamePosition(3) As Integer
         Dim filestr As String
         Dim hairetu() As String
         Dim i As Integer
@@ -509,7 +509,7 @@ Public Class Form1
         sReader.Close()
         hairetu = Split(filestr, ",")
         For i = 0 To 3
-            ZahyouX(i) = Integer.Parse(hairetu(i))
+            NamePosition(i) = Integer.Parse(hairetu(i))
         Next
 
         '&&&&&&&&'g.iniを読み込む   &&&&&&&&&&&&&&&&
@@ -615,7 +615,7 @@ Public Class Form1
 
         filestr = Nothing
         goukei = 0
-        g.DrawString("99", TotalFont, System.Drawing.Brushes.Red, ZahyouX(0) + ZahyouX(2) + TotalRight, ZahyouX(1) + ZahyouX(3) - TotalUp)
+        g.DrawString("99", TotalFont, System.Drawing.Brushes.Red, NamePosition(0) + NamePosition(2) + TotalRight, NamePosition(1) + NamePosition(3) - TotalUp)
 
         ' The preview, like the blanked scans below, is JPEG data under a .png name. Images are
         ' decoded by content, so later loads still work.
@@ -627,7 +627,7 @@ Public Class Form1
         sReader.Close()
         g.Dispose()
         targetimage.Dispose()
-        Erase ZahyouX
+        Erase NamePosition
         Erase hairetu
         Erase xy
 
