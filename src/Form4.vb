@@ -606,7 +606,7 @@ Public Class Form4
         LabelNowPage.Text = CStr(NowPage + 1)
     End Sub
 
-    Private Sub SetNowTradeText()
+    Private Sub SetNowMondaiText()
         If NowMondai < 0 Then
             Label2.Text = ""
         Else
@@ -863,7 +863,7 @@ Public Class Form4
         NowMondai = -1
         ResetNowPage()
         SaitenzumiHihyoujiKirikae("ON")
-        SetNowTradeText()
+        SetNowMondaiText()
         FlowLayoutPanel2.VerticalScroll.LargeChange = 700
         FlowLayoutPanel2.VerticalScroll.SmallChange = 70
         AddHandler FlowLayoutPanel2.Click, AddressOf KiritoriGroup_MouseDown
@@ -952,7 +952,7 @@ Public Class Form4
     Private Sub ShowMondai(ByVal bangou As Integer)
         GetPicPosition()
         MakeKiritoriUsedFile(bangou)
-        SetNowTradeText()
+        SetNowMondaiText()
         ReadfromKiritoriSaitenFile(bangou)
         SetPointtoBox()
         SetCommenttoBox()
